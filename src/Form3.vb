@@ -9,6 +9,12 @@ Public Class Form3
         AddHandler Load, AddressOf Form3_Load
     End Sub
 
+    Private Sub Form3_Load(sender As Object, e As EventArgs)
+        ' The media id and the song's duration in seconds come from the command line.
+        Label1.Text = My.Application.CommandLineArgs(0)
+        Label4.Text = My.Application.CommandLineArgs(1)
+    End Sub
+
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Polled once a second until the link file appears. Stopping first means the URL is set
         ' only once.
