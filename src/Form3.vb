@@ -20,8 +20,8 @@ Public Class Form3
         ' only once.
         If Dir(Environ("temp") & "\MEDIA-DOWNLOAD-LIST2\" & Label1.Text & "\" & "1.txt") <> "" Then
             Timer1.Stop()
-            Dim Fname8 As String = Environ("temp") & "\MEDIA-DOWNLOAD-LIST2\" & Label1.Text & "\" & "1.txt"
-            Using reader As New StreamReader(Fname8)
+            Dim linkFile As String = Environ("temp") & "\MEDIA-DOWNLOAD-LIST2\" & Label1.Text & "\" & "1.txt"
+            Using reader As New StreamReader(linkFile)
                 Dim sLine As String = reader.ReadToEnd()
                 Label2.Text = sLine
                 AxWindowsMediaPlayer1.settings.autoStart = True
@@ -42,9 +42,9 @@ Public Class Form3
     Dim nHours As Long
     Dim nMinutes As Long
     Dim nSeconds As Long
-    Dim hepsi As String
+    Dim positionText As String
     Dim title3 As String
-    Dim hepsi1 As String = ""
+    Dim durationText As String = ""
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
 
 
@@ -68,10 +68,10 @@ Public Class Form3
             seconds1 = "0" & nSeconds
         End If
         If hours1 = "00" Then
-            hepsi = minutes1 & ":" & seconds1
+            positionText = minutes1 & ":" & seconds1
         End If
         If hours1 <> "00" Then
-            hepsi = hours1 & ":" & minutes1 & ":" & seconds1
+            positionText = hours1 & ":" & minutes1 & ":" & seconds1
         End If
 
         ' Label4.Text must hold a whole number of seconds, because the conversion to Long throws
@@ -94,18 +94,18 @@ Public Class Form3
             seconds1 = "0" & nSeconds
         End If
         If hours1 = "00" Then
-            hepsi1 = minutes1 & ":" & seconds1
+            durationText = minutes1 & ":" & seconds1
         End If
         If hours1 <> "00" Then
-            hepsi1 = hours1 & ":" & minutes1 & ":" & seconds1
+            durationText = hours1 & ":" & minutes1 & ":" & seconds1
         End If
         ' Label3 holds the player's status text. On a match, the third space-separated word is
         ' shown as the bitrate, so that text must contain at least three words.
         If InStr(Label3.Text, "videoplayback'") > 0 Then
             Dim split_array() As String
             split_array = Split(Label3.Text, " ")
-            Dim title As String = split_array(2)
-            Text = "Playing... " & title & " kbits - " & hepsi & "/" & hepsi1
+            Dim bitrate As String = split_array(2)
+            Text = "Playing... " & bitrate & " kbits - " & positionText & "/" & durationText
         Else
             Text = Label3.Text
         End If
