@@ -22,13 +22,12 @@ Public Class Form3
             Timer1.Stop()
             Dim linkFile As String = Environ("temp") & "\MEDIA-DOWNLOAD-LIST2\" & Label1.Text & "\" & "1.txt"
             Using reader As New StreamReader(linkFile)
-                Dim sLine As String = reader.ReadToEnd()
-                Label2.Text = sLine
+                Label2.Text = reader.ReadToEnd()
                 AxWindowsMediaPlayer1.settings.autoStart = True
                 ' CR and LF are removed so that a trailing line break in the file does not become
                 ' part of the URL.
-                Label2.Text = Replace(Label2.Text, Chr(10), "")
-                Label2.Text = Replace(Label2.Text, Chr(13), "")
+                Label2.Text = Replace(Label2.Text, vbLf, "")
+                Label2.Text = Replace(Label2.Text, vbCr, "")
                 AxWindowsMediaPlayer1.URL = Label2.Text
                 ' Title updates begin only once a URL has been set.
                 Timer2.Start()
