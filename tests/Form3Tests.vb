@@ -1,4 +1,4 @@
-' One test a job of Form3 and the program, under Xvfb: the timers tick while the test pumps messages.
+' Tests of Form3 and the program, under Xvfb: the timers tick while the test pumps messages.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class Form3Tests
